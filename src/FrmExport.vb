@@ -51,9 +51,9 @@ Public Class FrmExport
                     LsourceList = mmo.myLists.StudyList
                 Case Status.ListStatuses.AnnoList
                     LsourceList = mmo.myLists.AnnoList
-                Case Status.ListStatuses.HistoryList
+                Case Status.ListStatuses.HisList
                     LsourceList = mmo.myLists.HisList
-                Case Status.ListStatuses.CustomizeList
+                Case Status.ListStatuses.CusList
                     LsourceList = mmo.myLists.CusWordList
             End Select
         End If
