@@ -104,7 +104,6 @@ Public Class FrmAddNew
             Me.tbDetail.Text = dicFetch.GetExplainSimplify(fetchRes)
             ' Reset the baseline so an unedited lookup result does not count as a user change.
             _orgExp = Me.tbDetail.Text
-            currentItem.userExp = _orgExp
         Else
             Me.tbDetail.Text = ""
         End If

@@ -87,9 +87,9 @@ Public Class FrmExport
                         Else
                             Dim exp As String = mmo.DicFetch.GetHTMLExplain(FormalWordItem.dbidx, DicHTMLLayout.ExpFrameStyle.Desktop, False, True)
                             'Remove buttons. for save no exp.
-                            Dim tmppattern = "<button\s+class=""ha-copy""[^>]*>[\s\S]*</button>"
-                            ' The pattern is greedy, so one match removes everything from the
-                            ' first copy button to the last closing button tag.
+                            Dim tmppattern = "<button\s+class=""ha-copy""[^>]*>[\s\S]*?</button>"
+                            ' The pattern is lazy, so each match removes one copy button and no
+                            ' text between two of them.
                             exp = Regex.Replace(exp, tmppattern, "")
                             explain = DicData.FilteHTML(exp, False)
                         End If
@@ -100,12 +100,13 @@ Public Class FrmExport
                             If noteEx <> Nothing Then
                                 ' Note line breaks become "<br>" so they follow the same path as
                                 ' the explanation's HTML.
-                                explain &= "<br>" & My.Resources.Frm144_NoteInEXP & "<br>" & NoteItem.userExp.Replace(vbLf, "<br>")
+                                explain &= "<br>" & My.Resources.Frm144_NoteInEXP & "<br>" & NoteItem.userExp.Replace(vbCrLf, "<br>").Replace(vbLf, "<br>")
                             End If
                         End If
                         'Add user's anno 
                         FormalWordItem.userExp = explain
                     Catch ex As Exception
+                        hasErrorIE = True
                     End Try
                 End If
                 ' With needExp False the clone keeps its stored userExp unchanged.
@@ -151,20 +152,21 @@ Public Class FrmExport
 
         Try
             'Create a writer and open the file
-            Dim mywriter As New StreamWriter(New FileStream(selectedFilename, FileMode.Create, FileAccess.Write, FileShare.None), System.Text.Encoding.Unicode)
-            ' The loop stops at index 500, so at most 501 words are written.
-            For wordCnt As Integer = 0 To Math.Min(Exporting.Count - 1, 500)
-                Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
+            Using mywriter As New StreamWriter(New FileStream(selectedFilename, FileMode.Create, FileAccess.Write, FileShare.None), System.Text.Encoding.Unicode)
+                ' The loop stops at index 500, so at most 501 words are written.
+                For wordCnt As Integer = 0 To Math.Min(Exporting.Count - 1, 500)
+                    Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
 
-                ' Each word is one line, "word@explanation", with line breaks turned into "@";
-                ' CRLF is replaced first so it gives one "@" instead of two. For example "line1"
-                ' CRLF "line2" becomes "word@line1@line2".
-                mywriter.WriteLine(tmp.Word & "@" &
-                           DicData.FilteHTML(tmp.userExp, True).Replace(vbCrLf, "@").Replace(vbLf, "@").Replace(vbCr, "@").Replace("&nbsp;", " "))
-            Next
-            MsgBox("导出成功。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
-            mywriter.Close()
-            Return True
+                    ' Each word is one line, "word@explanation", with line breaks turned into "@";
+                    ' CRLF is replaced first so it gives one "@" instead of two. For example "line1"
+                    ' CRLF "line2" becomes "word@line1@line2".
+                    mywriter.WriteLine(tmp.Word & "@" &
+                               DicData.FilteHTML(tmp.userExp, True).Replace(vbCrLf, "@").Replace(vbLf, "@").Replace(vbCr, "@").Replace("&nbsp;", " "))
+                Next
+                MsgBox("导出成功。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
+                mywriter.Close()
+                Return True
+            End Using
         Catch E As Exception
             MsgBox(E.ToString, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
 
@@ -181,21 +183,22 @@ Public Class FrmExport
 
         Try
             'Create a writer and open the file
-            Dim mywriter As New StreamWriter(New FileStream(selectedFilename, FileMode.Create, FileAccess.Write, FileShare.None), System.Text.Encoding.Unicode)
-            ' Header line in the form appinfo@listname@listnativename, followed by one
-            ' "word@encoded explanation" line per word.
-            mywriter.WriteLine("1@" & ListTitle & "-" & Now.ToString & "@StudyList")
-            'appinfo@listname@listnativename
-            For wordCnt As Integer = 0 To Exporting.Count - 1
-                Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
-                ' CRLF is replaced before lone LF or CR so a Windows line break becomes ", "
-                ' rather than two separate replacements.
-                mywriter.WriteLine(tmp.Word & "@" &
-                           EncryptRev(DicData.FilteHTML(tmp.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
-            Next
-            MsgBox("导出成功！ 您可以在法语助手迷你背单词中选择刚才导出的词库。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
-            mywriter.Close()
-            Return True
+            Using mywriter As New StreamWriter(New FileStream(selectedFilename, FileMode.Create, FileAccess.Write, FileShare.None), System.Text.Encoding.Unicode)
+                ' Header line in the form appinfo@listname@listnativename, followed by one
+                ' "word@encoded explanation" line per word.
+                mywriter.WriteLine("1@" & ListTitle & "-" & Now.ToString & "@StudyList")
+                'appinfo@listname@listnativename
+                For wordCnt As Integer = 0 To Exporting.Count - 1
+                    Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
+                    ' CRLF is replaced before lone LF or CR so a Windows line break becomes ", "
+                    ' rather than two separate replacements.
+                    mywriter.WriteLine(tmp.Word & "@" &
+                               EncryptRev(DicData.FilteHTML(tmp.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
+                Next
+                MsgBox("导出成功！ 您可以在法语助手迷你背单词中选择刚才导出的词库。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
+                mywriter.Close()
+                Return True
+            End Using
         Catch E As Exception
             MsgBox(E.ToString, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical)
 

@@ -47,7 +47,14 @@ Public Class FrmMain
         myListCache.Clear()
         For Each item As CustomizeListItemSQL In myLists.GetList(myStatus.ListStatus)
             If item.Tombstone = False AndAlso (myStatus.CurrentStudyListCatID = -1 OrElse item.CategoryTag.Contains(myStatus.CurrentStudyListCatID)) Then
-                Dim row As New ListViewItem({item.Word, item.userExp, item.Rating.ToString, item.ItemAddtime.ToString})
+                ' A dictionary word with no explanation of the user's own shows the dictionary's.
+                Dim explanation As String = item.userExp
+                Dim entry As DBIndex = Nothing
+                If explanation = Nothing AndAlso item.dbidx.RecordType <> -999 AndAlso myStatus.ListStatus <> Status.ListStatuses.AnnoList _
+                    AndAlso DicFetch.MainDataBase.GetDicIdx(item.Word, False, entry) Then
+                    explanation = DicFetch.GetExplainSimplify(entry)
+                End If
+                Dim row As New ListViewItem({item.Word, explanation, item.Rating.ToString, item.ItemAddtime.ToString})
                 row.Tag = item
                 myListCache.Add(row)
             End If
@@ -66,8 +73,9 @@ Public Class FrmMain
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEdit.Click, ListView.DoubleClick
         If ListView.SelectedIndices.Count = 0 Then Return
-        Dim item As CustomizeListItemSQL = myListCache(ListView.SelectedIndices(0)).Tag
-        EditItem(item, item.userExp)
+        Dim row As ListViewItem = myListCache(ListView.SelectedIndices(0))
+        ' The explanation shown is the edit text, so that a dictionary word opens in edit mode too.
+        EditItem(row.Tag, row.SubItems(1).Text)
     End Sub
 
     ''' <summary>Opens FrmAddNew on the item; on OK saves it and shows the list again.</summary>

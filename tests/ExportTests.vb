@@ -1,6 +1,6 @@
 Public Class ExportTests
     ''' <summary>Exports the list shown through the export dialog, as a user does; the file's text, or Nothing when none is written.</summary>
-    Friend Shared Function Export(ByVal main As FrmMain, ByVal format As Integer, ByVal ext As String, Optional ByVal full As Boolean = False, Optional ByVal selectedOnly As Boolean = False) As String
+    Friend Shared Function Export(ByVal main As FrmMain, ByVal format As Integer, ByVal ext As String, Optional ByVal full As Boolean = False, Optional ByVal selectedOnly As Boolean = False, Optional ByVal thenAnswer As Action(Of Form) = Nothing) As String
         Dim file As String = MainWindowTests.TempFile(ext)
         Using New Answers(Sub(f As FrmExport)
                               Dim formats() As RadioButton = {f.Radio1, f.Radio2, f.Radio3, f.Radio4}
@@ -8,7 +8,7 @@ Public Class ExportTests
                               f.rbFull.Checked = full
                               f.cbExportSelected.Checked = selectedOnly
                               f.Button1.PerformClick()
-                          End Sub, Answers.SaveAs(file))
+                          End Sub, Answers.SaveAs(file), If(thenAnswer, Sub(box As Form) box.Close()))
             main.btnExport.PerformClick()
         End Using
         Return If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
@@ -18,13 +18,17 @@ Public Class ExportTests
     Private Shared Function StudyMain() As FrmMain
         Dim main As FrmMain = MainWindowTests.NewMain(MainWindowTests.TempFile("db"), Status.ListStatuses.StudyList,
                                                       MainWindowTests.Word("maison", "", 2, 1), MainWindowTests.Word("suis", "", 1, 1), MainWindowTests.Word("chat", "", 3))
-        main.myLists.SaveItem(MainWindowTests.Word("maison", "要记住的词" & vbLf & "第二行", 0), Status.ListStatuses.AnnoList)
+        main.myLists.SaveItem(MainWindowTests.Word("maison", "要记住的词" & vbCrLf & "第二行", 0), Status.ListStatuses.AnnoList)
         Return main
     End Function
 
     <Fact>
-    Public Sub HtmlHoldsTheFullExplanationWithoutItsButtonAndTheNote()
-        Dim html As String = Export(StudyMain(), 0, "htm", full:=True)
+    Public Sub HtmlHoldsTheFullExplanationWithoutItsButtonAndTheNoteAndWarnsOfAWordNotFound()
+        Dim main As FrmMain = StudyMain()
+        main.myLists.SaveItem(MainWindowTests.Word("zzz", "", 1), Status.ListStatuses.StudyList)
+        Dim warning As String = Nothing
+        Dim html As String = Export(main, 0, "htm", full:=True, thenAnswer:=Sub(box As Form) warning = box.Text)
+        Assert.Equal("德语助手  ", warning)
         Assert.Contains("<tr><td>maison</td><td>maison<br>n.f. 房子，住宅<br>家，家庭<br>例：Je rentre à la maison. 我回家。<br>【我的笔记】<br>要记住的词<br>第二行</td>", html)
         Assert.DoesNotContain("复制", html)
         Assert.Contains("<tr><td>chat</td>", html)

@@ -43,7 +43,7 @@ Public Class MainWindowTests
         Dim groupId As Long = main.myStatus.CurrentStudyListCatID
         main.Close()
         Dim reloaded As CustomizeListItemSQL = Assert.Single(New FrmMain(dataFile).myLists.StudyList)
-        Assert.Equal({"merci", "int. 谢谢", "2", groupId.ToString},
+        Assert.Equal({"merci", "", "2", groupId.ToString},
                      {reloaded.Word, reloaded.userExp, reloaded.Rating.ToString, reloaded.CategoryTag.Single.ToString})
     End Sub
 
@@ -71,7 +71,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub RatingZeroKeepsAWordOutOfTheStudyList()
         Dim dataFile As String = TempFile("db")
-        Dim main As FrmMain = NewMain(dataFile, Status.ListStatuses.StudyList, Word("pain", "n.m. 面包", 1))
+        Dim main As FrmMain = NewMain(dataFile, Status.ListStatuses.StudyList, Word("pain", "", 1))
         Using New Answers(Sub(f As FrmAddNew)
                               f.tbWord.Text = "eau"
                               f.btnOk.PerformClick()
