@@ -46,7 +46,7 @@ Public Class FrmAddNew
     Private _orgExp As String
 
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
+    Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
         currentItem.Word = Me.tbWord.Text
         ' The explanation is stored only when the user changed it since loading or the last
         ' lookup.
@@ -76,11 +76,11 @@ Public Class FrmAddNew
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub TextBox1_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbWord.GotFocus
+    Private Sub tbWord_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbWord.GotFocus
         SystemCtrl.FixIME(Me.Handle.ToInt32)
     End Sub
 
-    Private Sub TextBox2_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbDetail.GotFocus
+    Private Sub tbDetail_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbDetail.GotFocus
         SystemCtrl.FixIME(Me.Handle.ToInt32)
     End Sub
 
