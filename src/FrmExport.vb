@@ -123,7 +123,7 @@ Public Class FrmExport
 
     Private Function SaveHtml() As Boolean
 
-        Dim selectedFilename As String = ShowFileOpenDlg("Html File |*.html;*.htm|所有文件 (*.*)|*.*", "htm")
+        Dim selectedFilename As String = ShowFileSaveDlg("Html File |*.html;*.htm|所有文件 (*.*)|*.*", "htm")
         If selectedFilename = Nothing Then Return False
 
         Try
@@ -145,7 +145,7 @@ Public Class FrmExport
 
     Private Function SaveTxt() As Boolean
 
-        Dim selectedFilename As String = ShowFileOpenDlg("文本文件 (Unicode) |*.txt", "txt")
+        Dim selectedFilename As String = ShowFileSaveDlg("文本文件 (Unicode) |*.txt", "txt")
         If selectedFilename = Nothing Then Return False
 
         Dim Exporting As List(Of CustomizeListItemSQL) = GenerateList(True)
@@ -176,7 +176,7 @@ Public Class FrmExport
 
     Private Function SaveRecite() As Boolean
 
-        Dim selectedFilename As String = ShowFileOpenDlg("法语助手单词记忆文件|*.rev", "rev")
+        Dim selectedFilename As String = ShowFileSaveDlg("法语助手单词记忆文件|*.rev", "rev")
         If selectedFilename = Nothing Then Return False
 
         Dim Exporting As List(Of CustomizeListItemSQL) = GenerateList(True)
@@ -193,7 +193,7 @@ Public Class FrmExport
                     ' CRLF is replaced before lone LF or CR so a Windows line break becomes ", "
                     ' rather than two separate replacements.
                     mywriter.WriteLine(tmp.Word & "@" &
-                               EncryptRev(DicData.FilteHTML(tmp.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
+                               EncodeRev(DicData.FilteHTML(tmp.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
                 Next
                 MsgBox("导出成功！ 您可以在法语助手迷你背单词中选择刚才导出的词库。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
                 mywriter.Close()
@@ -208,10 +208,10 @@ Public Class FrmExport
     ''' Encodes the text as UTF-7 bytes, then Base64. The Base64 alphabet has no "@", so the field
     ''' separator stays unambiguous; for example "a" gives "YQ==".
     ''' </summary>
-    Private Function EncryptRev(ByVal WordToEncrypt As String) As String
+    Private Function EncodeRev(ByVal WordToEncode As String) As String
         Dim EncData_byte() As Byte
 
-        EncData_byte = System.Text.Encoding.UTF7.GetBytes(WordToEncrypt)
+        EncData_byte = System.Text.Encoding.UTF7.GetBytes(WordToEncode)
         Return Convert.ToBase64String(EncData_byte)
 
     End Function
@@ -219,7 +219,7 @@ Public Class FrmExport
     Private Function ExportStudyListXml() As Boolean
         ' The default name carries the current date, with the month unpadded and the day padded to
         ' two digits.
-        Dim selectedFilename As String = ShowFileOpenDlg("法语助手导出生词本|*.xml", "xml", "Peldatia_Study_" & Now.ToString("yyyy-M-dd"))
+        Dim selectedFilename As String = ShowFileSaveDlg("法语助手导出生词本|*.xml", "xml", "Peldatia_Study_" & Now.ToString("yyyy-M-dd"))
         If selectedFilename = Nothing Then Return False
 
         Try
@@ -272,7 +272,7 @@ Public Class FrmExport
     ''' the chosen file already exists, it is deleted as soon as the dialog is confirmed, before any
     ''' export runs.
     ''' </summary>
-    Private Function ShowFileOpenDlg(ByVal mFilter As String, ByVal mExt As String, Optional ByVal mFileName As String = Nothing) As String
+    Private Function ShowFileSaveDlg(ByVal mFilter As String, ByVal mExt As String, Optional ByVal mFileName As String = Nothing) As String
         Dim SaveFiledlg As New SaveFileDialog
         SaveFiledlg.RestoreDirectory = True
         SaveFiledlg.Filter = mFilter
