@@ -14,13 +14,13 @@ Public Class FrmExport
     ''' The font is set before InitializeComponent so the controls created there inherit it as their
     ''' ambient font.
     ''' </summary>
-    Sub New(ByVal mother As FrmMain, ByVal _lisTitle As String, ByVal _listType As Integer)
+    Sub New(ByVal mother As FrmMain, ByVal _listTitle As String, ByVal _listType As Integer)
 
         ' 此调用是 Windows 窗体设计器所必需的。
         Me.Font = SystemFonts.MessageBoxFont
         InitializeComponent()
         motherForm = mother
-        ListTitle = _lisTitle
+        ListTitle = _listTitle
         ListType = _listType
         ' 在 InitializeComponent() 调用之后添加任何初始化。
 
