@@ -316,9 +316,9 @@ Public Class FrmExport
         ElseIf Radio3.Checked Then
             exported = SaveRecite()
         ElseIf Radio4.Checked Then
-            ' XML backup is allowed only when ListType is 1; otherwise exported stays False and
+            ' XML backup is allowed only for the study list; otherwise exported stays False and
             ' the dialog stays open.
-            If ListType = 1 Then
+            If ListType = Status.ListStatuses.StudyList Then
                 exported = ExportStudyListXml()
             Else
                 MsgBox("该选项仅能导出生词本中的单词，请首先选中生词本列表", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "德语助手  ")

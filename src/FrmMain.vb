@@ -101,7 +101,7 @@ Public Class FrmMain
     End Sub
 
     Private Sub btnExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExport.Click
-        Dim dialog As New FrmExport(Me, tvLists.SelectedNode.Text, CInt(myStatus.ListStatus))
+        Dim dialog As New FrmExport(Me, tvLists.SelectedNode.Text, myStatus.ListStatus)
         dialog.ShowDialog(Me)
     End Sub
 End Class
