@@ -33,7 +33,6 @@ Public Class FrmExport
     Private Function GenerateList(ByVal needExp As Boolean) As List(Of CustomizeListItemSQL)
 
         Dim hasErrorIE As Boolean = False
-        Dim mmo As FrmMain = motherForm
         Dim LsourceList As List(Of CustomizeListItemSQL) = Nothing 'Source
         Dim ListExporting As New List(Of CustomizeListItemSQL)
         Dim sisimp As Boolean = rbSimple.Checked
@@ -46,46 +45,46 @@ Public Class FrmExport
             Next
         Else
 
-            Select Case mmo.myStatus.ListStatus
+            Select Case motherForm.myStatus.ListStatus
                 Case Status.ListStatuses.StudyList
-                    LsourceList = mmo.myLists.StudyList
+                    LsourceList = motherForm.myLists.StudyList
                 Case Status.ListStatuses.AnnoList
-                    LsourceList = mmo.myLists.AnnoList
+                    LsourceList = motherForm.myLists.AnnoList
                 Case Status.ListStatuses.HisList
-                    LsourceList = mmo.myLists.HisList
+                    LsourceList = motherForm.myLists.HisList
                 Case Status.ListStatuses.CusList
-                    LsourceList = mmo.myLists.CusWordList
+                    LsourceList = motherForm.myLists.CusWordList
             End Select
         End If
         Dim FormalWordItem As CustomizeListItemSQL
 
         For Each justAnItemHere As CustomizeListItemSQL In LsourceList
             If justAnItemHere.Tombstone = False _
-                AndAlso (mmo.myStatus.CurrentStudyListCatID = -1 OrElse justAnItemHere.CategoryTag.Contains(mmo.myStatus.CurrentStudyListCatID)) Then
+                AndAlso (motherForm.myStatus.CurrentStudyListCatID = -1 OrElse justAnItemHere.CategoryTag.Contains(motherForm.myStatus.CurrentStudyListCatID)) Then
 
                 ' Works on a clone so that overwriting userExp below leaves the live list item
                 ' unchanged.
                 FormalWordItem = justAnItemHere.GetClone
 
                 ' The real dictionary index is resolved before any explanation is looked up.
-                CustomizeSQL.GetRealDbIdx(FormalWordItem.dbidx, mmo.DicFetch, mmo.cgFetch)
+                CustomizeSQL.GetRealDbIdx(FormalWordItem.dbidx, motherForm.DicFetch, motherForm.cgFetch)
                 Dim explain As String
                 If needExp Then
                     Try
                         If FormalWordItem.dbidx.IsCg Then
-                            mmo.cgFetch.GetCGDATA(0, FormalWordItem.dbidx, False)
-                            mmo.cgFetch.currentCGData.WhichCg = FormalWordItem.dbidx.WhichCg
-                            Dim tmpCatname As String = mmo.cgFetch.CG_Name(mmo.cgFetch.GetCgListIdx(FormalWordItem.dbidx.WhichCg))
-                            explain = tmpCatname + mmo.cgFetch.CG_Generate(True, mmo.cgFetch.currentCGData)
+                            motherForm.cgFetch.GetCGDATA(0, FormalWordItem.dbidx, False)
+                            motherForm.cgFetch.currentCGData.WhichCg = FormalWordItem.dbidx.WhichCg
+                            Dim tmpCatname As String = motherForm.cgFetch.CG_Name(motherForm.cgFetch.GetCgListIdx(FormalWordItem.dbidx.WhichCg))
+                            explain = tmpCatname + motherForm.cgFetch.CG_Generate(True, motherForm.cgFetch.currentCGData)
                         ElseIf FormalWordItem.dbidx.RecordType = -999 Then
                             explain = FormalWordItem.userExp
                             If explain = Nothing Then
                                 explain = ""
                             End If
                         ElseIf sisimp Then
-                            explain = mmo.DicFetch.GetExplainSimplify(FormalWordItem.dbidx)
+                            explain = motherForm.DicFetch.GetExplainSimplify(FormalWordItem.dbidx)
                         Else
-                            Dim exp As String = mmo.DicFetch.GetHTMLExplain(FormalWordItem.dbidx, DicHTMLLayout.ExpFrameStyle.Desktop, False, True)
+                            Dim exp As String = motherForm.DicFetch.GetHTMLExplain(FormalWordItem.dbidx, DicHTMLLayout.ExpFrameStyle.Desktop, False, True)
                             'Remove buttons. for save no exp.
                             Dim tmppattern = "<button\s+class=""ha-copy""[^>]*>[\s\S]*?</button>"
                             ' The pattern is lazy, so each match removes one copy button and no
@@ -94,10 +93,8 @@ Public Class FrmExport
                             explain = DicData.FilteHTML(exp, False)
                         End If
                         Dim NoteItem As New CustomizeListItemSQL(FormalWordItem.dbidx)
-                        Dim noteEx As String
-                        If mmo.myLists.SqlGetAnnoListItem(NoteItem) Then
-                            noteEx = NoteItem.userExp
-                            If noteEx <> Nothing Then
+                        If motherForm.myLists.SqlGetAnnoListItem(NoteItem) Then
+                            If NoteItem.userExp <> Nothing Then
                                 ' Note line breaks become "<br>" so they follow the same path as
                                 ' the explanation's HTML.
                                 explain &= "<br>" & My.Resources.Frm144_NoteInEXP & "<br>" & NoteItem.userExp.Replace(vbCrLf, "<br>").Replace(vbLf, "<br>")
@@ -276,7 +273,7 @@ Public Class FrmExport
         Dim SaveFiledlg As New SaveFileDialog
         SaveFiledlg.RestoreDirectory = True
         SaveFiledlg.Filter = mFilter
-        SaveFiledlg.DefaultExt = (mExt)
+        SaveFiledlg.DefaultExt = mExt
 
         If mFileName IsNot Nothing Then
             SaveFiledlg.FileName = mFileName & "." & mExt
