@@ -35,7 +35,7 @@ Public Class FrmExport
         Dim hasErrorIE As Boolean = False
         Dim LsourceList As List(Of CustomizeListItemSQL) = Nothing 'Source
         Dim ListExporting As New List(Of CustomizeListItemSQL)
-        Dim sisimp As Boolean = rbSimple.Checked
+        Dim isSimple As Boolean = rbSimple.Checked
         If cbExportSelected.Checked Then
             LsourceList = New List(Of CustomizeListItemSQL)
             ' Selected indices are looked up in myListCache, so the cache must be in the same
@@ -58,13 +58,13 @@ Public Class FrmExport
         End If
         Dim FormalWordItem As CustomizeListItemSQL
 
-        For Each justAnItemHere As CustomizeListItemSQL In LsourceList
-            If justAnItemHere.Tombstone = False _
-                AndAlso (motherForm.myStatus.CurrentStudyListCatID = -1 OrElse justAnItemHere.CategoryTag.Contains(motherForm.myStatus.CurrentStudyListCatID)) Then
+        For Each sourceItem As CustomizeListItemSQL In LsourceList
+            If sourceItem.Tombstone = False _
+                AndAlso (motherForm.myStatus.CurrentStudyListCatID = -1 OrElse sourceItem.CategoryTag.Contains(motherForm.myStatus.CurrentStudyListCatID)) Then
 
                 ' Works on a clone so that overwriting userExp below leaves the live list item
                 ' unchanged.
-                FormalWordItem = justAnItemHere.GetClone
+                FormalWordItem = sourceItem.GetClone
 
                 ' The real dictionary index is resolved before any explanation is looked up.
                 CustomizeSQL.GetRealDbIdx(FormalWordItem.dbidx, motherForm.DicFetch, motherForm.cgFetch)
@@ -74,14 +74,14 @@ Public Class FrmExport
                         If FormalWordItem.dbidx.IsCg Then
                             motherForm.cgFetch.GetCGDATA(0, FormalWordItem.dbidx, False)
                             motherForm.cgFetch.currentCGData.WhichCg = FormalWordItem.dbidx.WhichCg
-                            Dim tmpCatname As String = motherForm.cgFetch.CG_Name(motherForm.cgFetch.GetCgListIdx(FormalWordItem.dbidx.WhichCg))
-                            explain = tmpCatname + motherForm.cgFetch.CG_Generate(True, motherForm.cgFetch.currentCGData)
+                            Dim tenseName As String = motherForm.cgFetch.CG_Name(motherForm.cgFetch.GetCgListIdx(FormalWordItem.dbidx.WhichCg))
+                            explain = tenseName + motherForm.cgFetch.CG_Generate(True, motherForm.cgFetch.currentCGData)
                         ElseIf FormalWordItem.dbidx.RecordType = -999 Then
                             explain = FormalWordItem.userExp
                             If explain = Nothing Then
                                 explain = ""
                             End If
-                        ElseIf sisimp Then
+                        ElseIf isSimple Then
                             explain = motherForm.DicFetch.GetExplainSimplify(FormalWordItem.dbidx)
                         Else
                             Dim exp As String = motherForm.DicFetch.GetHTMLExplain(FormalWordItem.dbidx, DicHTMLLayout.ExpFrameStyle.Desktop, False, True)
