@@ -86,10 +86,10 @@ Public Class FrmExport
                         Else
                             Dim exp As String = motherForm.DicFetch.GetHTMLExplain(FormalWordItem.dbidx, DicHTMLLayout.ExpFrameStyle.Desktop, False, True)
                             'Remove buttons. for save no exp.
-                            Dim tmppattern = "<button\s+class=""ha-copy""[^>]*>[\s\S]*?</button>"
+                            Dim copyButtonPattern = "<button\s+class=""ha-copy""[^>]*>[\s\S]*?</button>"
                             ' The pattern is lazy, so each match removes one copy button and no
                             ' text between two of them.
-                            exp = Regex.Replace(exp, tmppattern, "")
+                            exp = Regex.Replace(exp, copyButtonPattern, "")
                             explain = DicData.FilteHTML(exp, False)
                         End If
                         Dim NoteItem As New CustomizeListItemSQL(FormalWordItem.dbidx)
@@ -129,8 +129,8 @@ Public Class FrmExport
 
             'Write to htm file:
             For wordCnt As Integer = 0 To Exporting.Count - 1
-                Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
-                tmpHTMLStudyListExporting.AddWord(tmp.Word, tmp.userExp, tmp.ItemAddtime.ToString, tmp.Rating)
+                Dim item As CustomizeListItemSQL = Exporting(wordCnt)
+                tmpHTMLStudyListExporting.AddWord(item.Word, item.userExp, item.ItemAddtime.ToString, item.Rating)
             Next
             tmpHTMLStudyListExporting.WriteFile(selectedFilename)
             Return True
@@ -152,13 +152,13 @@ Public Class FrmExport
             Using mywriter As New StreamWriter(New FileStream(selectedFilename, FileMode.Create, FileAccess.Write, FileShare.None), System.Text.Encoding.Unicode)
                 ' The loop stops at index 500, so at most 501 words are written.
                 For wordCnt As Integer = 0 To Math.Min(Exporting.Count - 1, 500)
-                    Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
+                    Dim item As CustomizeListItemSQL = Exporting(wordCnt)
 
                     ' Each word is one line, "word@explanation", with line breaks turned into "@";
                     ' CRLF is replaced first so it gives one "@" instead of two. For example "line1"
                     ' CRLF "line2" becomes "word@line1@line2".
-                    mywriter.WriteLine(tmp.Word & "@" &
-                               DicData.FilteHTML(tmp.userExp, True).Replace(vbCrLf, "@").Replace(vbLf, "@").Replace(vbCr, "@").Replace("&nbsp;", " "))
+                    mywriter.WriteLine(item.Word & "@" &
+                               DicData.FilteHTML(item.userExp, True).Replace(vbCrLf, "@").Replace(vbLf, "@").Replace(vbCr, "@").Replace("&nbsp;", " "))
                 Next
                 MsgBox("导出成功。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
                 mywriter.Close()
@@ -186,11 +186,11 @@ Public Class FrmExport
                 mywriter.WriteLine("1@" & ListTitle & "-" & Now.ToString & "@StudyList")
                 'appinfo@listname@listnativename
                 For wordCnt As Integer = 0 To Exporting.Count - 1
-                    Dim tmp As CustomizeListItemSQL = Exporting(wordCnt)
+                    Dim item As CustomizeListItemSQL = Exporting(wordCnt)
                     ' CRLF is replaced before lone LF or CR so a Windows line break becomes ", "
                     ' rather than two separate replacements.
-                    mywriter.WriteLine(tmp.Word & "@" &
-                               EncodeRev(DicData.FilteHTML(tmp.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
+                    mywriter.WriteLine(item.Word & "@" &
+                               EncodeRev(DicData.FilteHTML(item.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
                 Next
                 MsgBox("导出成功！ 您可以在法语助手迷你背单词中选择刚才导出的词库。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
                 mywriter.Close()
