@@ -25,7 +25,7 @@ Public Class DicData
     ''' HTML to plain text: "&lt;br&gt;" becomes a line break and the other tags go. Entities are
     ''' decoded unless keepEntities is set.
     ''' </summary>
-    Public Shared Function FilteHTML(ByVal html As String, ByVal keepEntities As Boolean) As String
+    Public Shared Function FilterHTML(ByVal html As String, ByVal keepEntities As Boolean) As String
         Dim plain As String = Regex.Replace(If(html, ""), "<br\s*/?>", vbCrLf, RegexOptions.IgnoreCase)
         plain = Regex.Replace(plain, "<[^>]*>", "")
         Return If(keepEntities, plain, Net.WebUtility.HtmlDecode(plain))

@@ -90,7 +90,7 @@ Public Class FrmExport
                             ' The pattern is lazy, so each match removes one copy button and no
                             ' text between two of them.
                             exp = Regex.Replace(exp, copyButtonPattern, "")
-                            explain = DicData.FilteHTML(exp, False)
+                            explain = DicData.FilterHTML(exp, False)
                         End If
                         Dim NoteItem As New CustomizeListItemSQL(FormalWordItem.dbidx)
                         If motherForm.myLists.SqlGetAnnoListItem(NoteItem) Then
@@ -158,7 +158,7 @@ Public Class FrmExport
                     ' CRLF is replaced first so it gives one "@" instead of two. For example "line1"
                     ' CRLF "line2" becomes "word@line1@line2".
                     mywriter.WriteLine(item.Word & "@" &
-                               DicData.FilteHTML(item.userExp, True).Replace(vbCrLf, "@").Replace(vbLf, "@").Replace(vbCr, "@").Replace("&nbsp;", " "))
+                               DicData.FilterHTML(item.userExp, True).Replace(vbCrLf, "@").Replace(vbLf, "@").Replace(vbCr, "@").Replace("&nbsp;", " "))
                 Next
                 MsgBox("导出成功。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
                 mywriter.Close()
@@ -190,7 +190,7 @@ Public Class FrmExport
                     ' CRLF is replaced before lone LF or CR so a Windows line break becomes ", "
                     ' rather than two separate replacements.
                     mywriter.WriteLine(item.Word & "@" &
-                               EncodeRev(DicData.FilteHTML(item.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
+                               EncodeRev(DicData.FilterHTML(item.userExp, False).Replace(vbCrLf, ", ").Replace(vbLf, "  ").Replace(vbCr, "  ")))
                 Next
                 MsgBox("导出成功！ 您可以在法语助手迷你背单词中选择刚才导出的词库。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
                 mywriter.Close()
